@@ -1,8 +1,3 @@
-Imports System.IO
-Imports System.Windows.Forms
-Imports Directory_Submitter_Demo
-Imports Xunit
-
 Public Class UpdateServerFixture
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
 
