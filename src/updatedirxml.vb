@@ -23,6 +23,7 @@ Public Class updatedirxml
     Private Sub updatedirxml_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Label2.Visible = False
         Me.Label1.Text = "Pleace wait while directory database is updated"
+        t.SynchronizingObject = Me                          ' Run the timerfired event on the form's own thread.
         AddHandler t.Elapsed, AddressOf TimerFired          ' Everytime the interval lapses, run the timerfired event.
         t.Enabled = True
 
@@ -35,15 +36,16 @@ Public Class updatedirxml
             System.IO.File.Delete(strPathBackup)
         End If
 
-        System.IO.File.Copy(strPathOriginal, strPathBackup)
+        If System.IO.File.Exists(strPathOriginal) Then System.IO.File.Copy(strPathOriginal, strPathBackup)
 
         Try
             webClient.DownloadFile("http://updates.example/data/dirdata.xml", System.IO.Directory.GetCurrentDirectory() & "\dirdata.xml")
             t.Enabled = False
         Catch ex As Exception
-            System.IO.File.Copy(strPathBackup, strPathOriginal)
+            If System.IO.File.Exists(strPathBackup) Then System.IO.File.Copy(strPathBackup, strPathOriginal)
             Me.Label2.Visible = True
             Me.Label2.Text = "We faild to download the directory data ad this moment."
         End Try
+        webClient.Dispose()
     End Sub
 End Class

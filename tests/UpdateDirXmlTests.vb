@@ -31,12 +31,16 @@ Public Class UpdateDirXmlTests
         Assert.Equal(NewList, File.ReadAllText("dirdata.xml"))
     End Sub
 
-    <Fact>
-    Public Sub FailedDownloadPutsTheBackupBackAndTellsSo()
+    <Theory, InlineData(False), InlineData(True)>
+    Public Sub FailedDownloadPutsTheBackupBackAndTellsSo(ByVal firstRun As Boolean)
         File.Delete(served)
+        If firstRun Then File.Delete("dirdata.xml")
         Dim form As New updatedirxml()
+        Dim hiddenOn As System.Threading.Thread = Nothing
+        AddHandler form.Label2.VisibleChanged, Sub() hiddenOn = System.Threading.Thread.CurrentThread
         Application.Run(form)
-        Assert.Equal(OldList, File.ReadAllText("dirdata.xml"))
+        Assert.Same(System.Threading.Thread.CurrentThread, hiddenOn)
+        If Not firstRun Then Assert.Equal(OldList, File.ReadAllText("dirdata.xml"))
         Assert.Equal("We faild to download the directory data ad this moment.", form.Label2.Text)
     End Sub
 End Class
