@@ -39,7 +39,7 @@ Public Class updatedirxml
         If System.IO.File.Exists(strPathOriginal) Then System.IO.File.Copy(strPathOriginal, strPathBackup)
 
         Try
-            webClient.DownloadFile("http://updates.example/data/dirdata.xml", System.IO.Directory.GetCurrentDirectory() & "\dirdata.xml")
+            webClient.DownloadFile("http://updates.example/data/dirdata.xml", strPathOriginal)
             t.Enabled = False
         Catch ex As Exception
             If System.IO.File.Exists(strPathBackup) Then System.IO.File.Copy(strPathBackup, strPathOriginal)
