@@ -6,7 +6,7 @@ Public Class updatedirxml
 
     Dim strPathOriginal = System.IO.Directory.GetCurrentDirectory() & "\dirdata.xml"
     Dim strPathBackup = System.IO.Directory.GetCurrentDirectory() & "\dirdatabackup.xml"
-    Private t As New System.Timers.Timer(5000)          ' Set up the timer for 5 seconds
+    Private closeTimer As New System.Timers.Timer(5000) ' Set up the timer for 5 seconds
 
     Public Sub New()
         MyBase.New()
@@ -16,16 +16,16 @@ Public Class updatedirxml
     End Sub
 
     Public Sub TimerFired(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
-        t.Enabled = False
+        closeTimer.Enabled = False
         Me.Label2.Visible = False
         Me.Close()
     End Sub
     Private Sub updatedirxml_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Label2.Visible = False
         Me.Label1.Text = "Pleace wait while directory database is updated"
-        t.SynchronizingObject = Me                          ' Run the timerfired event on the form's own thread.
-        AddHandler t.Elapsed, AddressOf TimerFired          ' Everytime the interval lapses, run the timerfired event.
-        t.Enabled = True
+        closeTimer.SynchronizingObject = Me                 ' Run the timerfired event on the form's own thread.
+        AddHandler closeTimer.Elapsed, AddressOf TimerFired ' Everytime the interval lapses, run the timerfired event.
+        closeTimer.Enabled = True
 
 
     End Sub
@@ -40,7 +40,7 @@ Public Class updatedirxml
 
         Try
             webClient.DownloadFile("http://updates.example/data/dirdata.xml", strPathOriginal)
-            t.Enabled = False
+            closeTimer.Enabled = False
         Catch ex As Exception
             If System.IO.File.Exists(strPathBackup) Then System.IO.File.Copy(strPathBackup, strPathOriginal)
             Me.Label2.Visible = True
